@@ -228,6 +228,7 @@ Module basTaskScheduler
 
         rinfTask.Clear()
         Dim taskFolder As TaskScheduler.ITaskFolder
+        Dim lstExclusionTaskNames As List(Of String) = pGetTaskNameToExclusion()
 
         Try
 
@@ -244,6 +245,8 @@ Module basTaskScheduler
                 infTask.strTaskName = task.Name
                 ' Any task whose name contains "OneDrive", in any case, is never listed.
                 If infTask.strTaskName.ToUpper.IndexOf("ONEDRIVE") > -1 Then Continue For
+                ' A task named in the exclusion list (lstTaskExclusion.txt) is never listed either.
+                If lstExclusionTaskNames.Contains(infTask.strTaskName) Then Continue For
 
 
                 infTask.intStatusId = pIn2Number(state)
@@ -576,6 +579,13 @@ Module basTaskScheduler
         Dim strAppSetteing As String = pGetFolderAppSetting()
         Dim strPathFileExclusion As String = pAdd_PathFileNet(strAppSetteing, mFILE_TASK_EXCLUSION)
         lstExclusionTaskNames = New List(Of String)
+        Try
+            If File.Exists(strPathFileExclusion) Then
+                lstExclusionTaskNames.AddRange(File.ReadAllLines(strPathFileExclusion, System.Text.Encoding.GetEncoding("Shift-JIS")))
+            End If
+        Catch ex As Exception
+
+        End Try
         pGetTaskNameToExclusion = lstExclusionTaskNames
     End Function
 
@@ -590,6 +600,10 @@ Module basTaskScheduler
         pSaveTaskNameToExclusion = eRetCode.failed
         lstExclusionTaskNames = pGetTaskNameToExclusion()
         Try
+            strPathFileExclusion = pAdd_PathFileNet(pGetFolderAppSetting(), mFILE_TASK_EXCLUSION)
+            If Not lstExclusionTaskNames.Contains(strTaskName) Then lstExclusionTaskNames.Add(strTaskName)
+            File.WriteAllLines(strPathFileExclusion, lstExclusionTaskNames, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            pSaveTaskNameToExclusion = eRetCode.ok
         Catch ex As Exception
 
         End Try

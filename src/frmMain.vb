@@ -316,6 +316,7 @@ Public Class frmMain
         ' The interval cannot be edited while AutoRun is on, because CalcNextTime reads it on
         ' every refresh.
         txtMinute.Enabled = Not chkAutoRun.Checked
+        mbolAutoRun = chkAutoRun.Checked
         basComm.pDoevents()
 
         If chkAutoRun.Checked Then
@@ -345,10 +346,8 @@ Public Class frmMain
 
         If chkDailyCSVPut.Checked Then
             chkDailyCSVPut.BackColor = Color.LightGreen
-            Me.TopMost = True
         Else
             chkDailyCSVPut.BackColor = Me.BackColor
-            Me.TopMost = False
         End If
         If Not mbolDebugMode Then Exit Sub
 
@@ -1262,6 +1261,8 @@ ExitProc:
                             For intCntActions As Integer = 0 To infActions.Count - 1
                                 bolwk = False
                                 If infActions_Wk.Count = 0 Then
+                                    ' The action's own file is not listed again beneath itself.
+                                    bolwk = (infwk.infAction(intCntAction).strFileNm.Trim.ToLower = infActions(intCntActions).strFileNm.Trim.ToLower)
                                 Else
                                     For intCntTest As Integer = 0 To infActions_Wk.Count - 1
                                         ' Nested files are listed once per action, matched by

@@ -1,0 +1,2 @@
+rem removes old logs
+del /q logs\*.log
