@@ -123,13 +123,13 @@ Module basTaskScheduler
             Case 100
                 Return pMSG_TASK_ACTION_STARTED
             Case 101
-                Return "Action Started"
+                Return "Task Start Failed"
             Case 102
                 Return pMSG_TASK_ACTION_COMPLETED
             Case 107
                 Return "Task triggered on scheduler"
             Case 108
-                Return "Task triggered by computer startup"
+                Return "Task triggered on event"
             Case 110
                 Return "Task triggered by user"
             Case 111
@@ -404,7 +404,7 @@ Module basTaskScheduler
                         Case TaskScheduler._TASK_TRIGGER_TYPE2.TASK_TRIGGER_MONTHLY
                             Dim monthlyTrigger As TaskScheduler.IMonthlyTrigger = CType(objTrigger, TaskScheduler.IMonthlyTrigger)
 
-                            infTriggerWk.strDetail = "毎月 : " & String.Join(",", {GetTime(pIn2String(monthlyTrigger.StartBoundary, False, "", False))}) & " 日 / 月 : " & pIn2String(monthlyTrigger.MonthsOfYear, False, "", False)
+                            infTriggerWk.strDetail = "毎月 : " & String.Join(",", Enumerable.Range(1, 31).Where(Function(d) (monthlyTrigger.DaysOfMonth And (1 << (d - 1))) <> 0)) & " 日 / 月 : " & pIn2String(monthlyTrigger.MonthsOfYear, False, "", False)
 
                         Case TaskScheduler._TASK_TRIGGER_TYPE2.TASK_TRIGGER_LOGON
                             Dim logonTrigger As TaskScheduler.ILogonTrigger = CType(objTrigger, TaskScheduler.ILogonTrigger)
@@ -512,7 +512,7 @@ Module basTaskScheduler
             ' event for the task is returned.
             Dim query = New EventLogQuery("Microsoft-Windows-TaskScheduler/Operational", PathType.LogName,
                  $"*[System[Provider[@Name='Microsoft-Windows-TaskScheduler'] and (EventID>0)]]
-                                     and *[EventData[Data[@Name='TaskName']='\{strTaskName}']]")
+                                     and *[EventData[Data[@Name='TaskName']=""\{strTaskName}""]]")
 
 
             strFwk = ""
@@ -748,15 +748,15 @@ Module basTaskScheduler
         End If
 
 
-        ' The old file is removed before writing. If it is still there afterwards, ok is returned
-        ' and nothing is written.
+        ' The old file is removed before writing. If it is still there afterwards, failed is
+        ' returned and nothing is written.
         If File.Exists(strPathFileColor) = True Then
             Try
                 File.Delete(strPathFileColor)
             Catch ex As Exception
 
             End Try
-            If File.Exists(strPathFileColor) = True Then Return eRetCode.ok
+            If File.Exists(strPathFileColor) = True Then Return eRetCode.failed
         End If
         fs = New StreamWriter(strPathFileColor, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
         Try
@@ -781,7 +781,7 @@ Module basTaskScheduler
             fs.Close()
             Return eRetCode.ok
         Catch ex As Exception
-
+            fs.Close()
         End Try
 
     End Function

@@ -76,14 +76,15 @@ Public Class frmColor
 
             '設定の変更を更新する。
             pRetVal = UpdateColorSetting()
-            ' A failed save keeps the form open and leaves pbolChangeColor unset.
-            If pRetVal = eRetCode.failed Then Return
 
 
             'メッセージラベル　短いメッセージをやめる
             pShowMessageLabel(Me, lblMessage, False, "Save Setting...", 3)
             'コマンドボタンを使用可とする
             pEnabledCommandBoutton(Me, True, False, True)
+
+            ' A failed save keeps the form open and leaves pbolChangeColor unset.
+            If pRetVal = eRetCode.failed Then Return
 
             'ok変更して更新した時には、colorchangeをivewにしらせる
             pbolChangeColor = True

@@ -51,7 +51,7 @@ Public Class frmMain
 
 
     Private Sub frmMain_FormClosing(sender As [Object], e As FormClosingEventArgs) Handles Me.FormClosing
-        ' The flag set in OSShutDown lets a shutdown close the form without saving. With AutoRun
+        ' The flag set in OSShutDown lets a logoff or shutdown close the form without saving. With AutoRun
         ' on, closing is refused so the refreshes keep running. Otherwise settings are saved.
         If mbolSystemShutdown Then
         ElseIf mbolAutoRun Then
@@ -475,7 +475,8 @@ Public Class frmMain
 
         Try
 
-            Dim fg As Brush = New SolidBrush(Me.lstTask.ForeColor)
+            Dim fgDefault As New SolidBrush(Me.lstTask.ForeColor)
+            Dim fg As Brush = fgDefault
 
             Dim strBuf As String = Me.lstTask.Items(e.Index)
 
@@ -505,6 +506,7 @@ Public Class frmMain
 
             e.Graphics.DrawString(Me.lstTask.Items(e.Index), e.Font, fg, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             e.DrawFocusRectangle()
+            fgDefault.Dispose()
 
         Catch ex As Exception
 
@@ -517,7 +519,8 @@ Public Class frmMain
 
         Try
 
-            Dim fg As Brush = New SolidBrush(Me.lstTaskHis.ForeColor)
+            Dim fgDefault As New SolidBrush(Me.lstTaskHis.ForeColor)
+            Dim fg As Brush = fgDefault
 
             Dim strBuf As String = Me.lstTaskHis.Items(e.Index)
 
@@ -554,6 +557,7 @@ Public Class frmMain
 
             e.Graphics.DrawString(Me.lstTaskHis.Items(e.Index), e.Font, fg, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             e.DrawFocusRectangle()
+            fgDefault.Dispose()
 
         Catch ex As Exception
 
@@ -705,7 +709,7 @@ ExitProc:
             pShowMessageLabel(Me, Me.lblMessage, True, "Seraching...", 3)
 
             ' Stopped so a slow refresh cannot overlap the next tick. GetTaskSchedulerStatus
-            ' restarts the timer, and CalcNextTime below then moves mNextTime again.
+            ' restarts the timer while AutoRun is on, and CalcNextTime below then moves mNextTime again.
             Call objTimer.Stop()
 
             mbolEvents = True
@@ -736,8 +740,8 @@ ExitProc:
 
     Private Sub OSShutDown(sender As Object, e As SessionEndingEventArgs)
 
-        ' シャットダウンが要因であればシャットダウン処理
-        If e.Reason = SessionEndReasons.SystemShutdown Then
+        ' ログオフかシャットダウンが要因であれば終了処理
+        If e.Reason = SessionEndReasons.SystemShutdown OrElse e.Reason = SessionEndReasons.Logoff Then
             mbolSystemShutdown = True
             Application.Exit()
 
@@ -857,9 +861,11 @@ ExitProc:
             objfstream = New System.IO.StreamWriter(strwkFile, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
             objfstream.WriteLine(stwkVal)
             objfstream.Close()
+            pRetVal = eRetCode.ok
 
         Catch ex As Exception
-
+            If objfstream IsNot Nothing Then objfstream.Close()
+            MessageBox.Show(Me, ex.Message, "Confirm", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Return pRetVal
@@ -1019,8 +1025,8 @@ ExitProc:
         mstrDayPrev1 = DateAdd(DateInterval.Day, -1, Now).ToString(mFORMAT_YMD)
         mstrDayPrev2 = DateAdd(DateInterval.Day, -2, Now).ToString(mFORMAT_YMD)
 
-        ' The timer stays stopped while the scheduler is queried and restarts after CalcNextTime,
-        ' so the next auto refresh is counted from the end of this one.
+        ' The timer stays stopped while the scheduler is queried and, with AutoRun on, restarts after
+        ' CalcNextTime, so the next auto refresh is counted from the end of this one.
         Call objTimer.Stop()
 
         pRetVal = basTaskScheduler.pGetTaskInfo(Not bolTaskAll, True, infTasks, True)
@@ -1092,7 +1098,7 @@ ExitProc:
 
         Call CalcNextTime()
 
-        Call objTimer.Start()
+        If chkAutoRun.Checked Then Call objTimer.Start()
 
     End Sub
 

@@ -18,10 +18,13 @@ Namespace Global.System.Diagnostics.Eventing.Reader
         Friend ReadOnly TaskPath As String
 
         ''' <summary>
-        ''' Keeps the task path that the XPath query names in Data[@Name='TaskName']='...'.
+        ''' Keeps the task path that the XPath query names in Data[@Name='TaskName']="..." or '...'.
+        ''' A query that this cannot read is refused, as the event log refuses malformed XPath.
         ''' </summary>
         Public Sub New(path As String, pathType As PathType, query As String)
-            TaskPath = Regex.Match(query, "@Name='TaskName'\]='([^']*)'").Groups(1).Value
+            Dim found As Match = Regex.Match(query, "@Name='TaskName'\]=(""([^""]*)""|'([^']*)')\]\]$")
+            If Not found.Success Then Throw New ArgumentException("The specified query is invalid.")
+            TaskPath = found.Groups(2).Value & found.Groups(3).Value
         End Sub
 
     End Class

@@ -81,6 +81,7 @@ Namespace TaskScheduler
 
     Public Interface IMonthlyTrigger
         Inherits ITrigger
+        ReadOnly Property DaysOfMonth As Integer
         ReadOnly Property MonthsOfYear As Short
     End Interface
 
@@ -377,6 +378,21 @@ Namespace TaskScheduler
                 Dim week As XElement = Schedule("ScheduleByWeek")
                 Return RegisteredTask.ReadMask(If(week Is Nothing, Nothing, week.Element(RegisteredTask.Ns + "DaysOfWeek")),
                     {"Sunday", "Monday", "Tuesday", "Wednesday", "Thursday", "Friday", "Saturday"})
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Day 1 is bit 0, day 31 bit 30; "Last" is bit 31.
+        ''' </summary>
+        Public ReadOnly Property DaysOfMonth As Integer Implements IMonthlyTrigger.DaysOfMonth
+            Get
+                Dim month As XElement = Schedule("ScheduleByMonth")
+                Dim mask As Integer = 0
+                If month Is Nothing OrElse month.Element(RegisteredTask.Ns + "DaysOfMonth") Is Nothing Then Return 0
+                For Each day As XElement In month.Element(RegisteredTask.Ns + "DaysOfMonth").Elements(RegisteredTask.Ns + "Day")
+                    mask = mask Or (1 << If(day.Value.Trim = "Last", 31, CInt(day.Value) - 1))
+                Next
+                Return mask
             End Get
         End Property
 

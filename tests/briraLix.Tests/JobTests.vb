@@ -55,6 +55,8 @@ Public Class JobTests
             Dim frm As frmMain = Sandbox.ShowMain()
             Try
                 frm.cmdSearch.PerformClick()
+                ' With AutoRun off, a search leaves the timer stopped.
+                Assert.False(frm.objTimer.Enabled)
                 Dim beta As String = "00.Running  :" & vbTab & betaRun.ToString(FMT) & vbTab & "Beta"
                 Dim alpha As String = "05.Ready    :" & vbTab & alphaRun.ToString(FMT) & vbTab & "Alpha"
                 Assert.Equal({beta, alpha}, frm.lstTask.Items.Cast(Of String))
@@ -193,6 +195,11 @@ Public Class JobTests
                 frm.Close()
                 Sandbox.Pump()
                 Assert.True(frm.Visible)
+
+                ' A logoff closes it all the same.
+                GetType(frmMain).GetMethod("OSShutDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, New SessionEndingEventArgs(SessionEndReasons.Logoff)})
+                Sandbox.Pump()
+                Assert.False(frm.Visible)
             Finally
                 Sandbox.CloseMain(frm)
             End Try
