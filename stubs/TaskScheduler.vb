@@ -20,12 +20,12 @@ Namespace TaskScheduler
         TASK_TRIGGER_DAILY = 2
         TASK_TRIGGER_WEEKLY = 3
         TASK_TRIGGER_MONTHLY = 4
-        TASK_TRIGGER_MONTHLY_DOW = 5
+        TASK_TRIGGER_MONTHLYDOW = 5
         TASK_TRIGGER_IDLE = 6
-        TASK_TRIGGER_REGIT = 7
+        TASK_TRIGGER_REGISTRATION = 7
         TASK_TRIGGER_BOOT = 8
         TASK_TRIGGER_LOGON = 9
-        TASK_TRIGGER_SESSEION = 10
+        TASK_TRIGGER_SESSION_STATE_CHANGE = 11
     End Enum
 
     Public Interface ITaskFolder
@@ -297,18 +297,18 @@ Namespace TaskScheduler
                     Case "CalendarTrigger"
                         If Schedule("ScheduleByWeek") IsNot Nothing Then Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_WEEKLY
                         If Schedule("ScheduleByMonth") IsNot Nothing Then Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_MONTHLY
-                        If Schedule("ScheduleByMonthDayOfWeek") IsNot Nothing Then Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_MONTHLY_DOW
+                        If Schedule("ScheduleByMonthDayOfWeek") IsNot Nothing Then Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_MONTHLYDOW
                         Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_DAILY
                     Case "IdleTrigger"
                         Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_IDLE
                     Case "RegistrationTrigger"
-                        Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_REGIT
+                        Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_REGISTRATION
                     Case "BootTrigger"
                         Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_BOOT
                     Case "LogonTrigger"
                         Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_LOGON
                     Case "SessionStateChangeTrigger"
-                        Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_SESSEION
+                        Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_SESSION_STATE_CHANGE
                 End Select
                 Return _TASK_TRIGGER_TYPE2.TASK_TRIGGER_EVENT
             End Get
