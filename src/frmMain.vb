@@ -50,7 +50,7 @@ Public Class frmMain
     Private mFILE_PS1_TASK_EXPORT As String = "_taskExport.ps1.txt"
 
 
-    Private Sub frmMain_FormClosing(sender As [Object], e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' The flag set in OSShutDown lets a logoff or shutdown close the form without saving. With AutoRun
         ' on, closing is refused so the refreshes keep running. Otherwise settings are saved.
         If mbolSystemShutdown Then
