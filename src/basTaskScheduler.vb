@@ -187,17 +187,17 @@ Module basTaskScheduler
         pGetTaskStatusIdToName = "07.Other    :"
         rbolStateExecute = False
 
-        ' States 0 and 2 are not in TASK_STATE, so they fall into Other. Only state 4 sets
+        ' States 0 and 2 are not in TASK_STATE, so they fall into Other. Only TASK_STATE_RUNNING sets
         ' rbolStateExecute.
         Select Case intId
-            Case 3
+            Case TASK_STATE.TASK_STATE_READY
                 pGetTaskStatusIdToName = "05.Ready    :"
                 rPutStatusId = 5
-            Case 4
+            Case TASK_STATE.TASK_STATE_RUNNING
                 pGetTaskStatusIdToName = pMSG_TASK_RUNNING
                 rPutStatusId = 0
                 rbolStateExecute = True
-            Case 1
+            Case TASK_STATE.TASK_STATE_DISABLED
                 rPutStatusId = 9
                 pGetTaskStatusIdToName = "09.Invalid  :"
             Case Else
@@ -259,7 +259,7 @@ Module basTaskScheduler
                 End If
 
 
-                ' When bolStateRunnning is True, only tasks in state 4 are kept. Otherwise every
+                ' When bolStateRunnning is True, only running tasks are kept. Otherwise every
                 ' task that is not skipped is kept.
                 If bolStateRunnning = False Then
                     strPut = True
@@ -281,7 +281,7 @@ Module basTaskScheduler
                     infTask.datTurnNew = "2099/12/31"
                 Else
                     pRetVal = pGetTaskName2History(infTask.strTaskName, infTask.infTaskHis, datInit, bolMessagePut)
-                    If infTask.intStatusId = 1 Then
+                    If infTask.intStatusId = TASK_STATE.TASK_STATE_DISABLED Then
                         infTask.datTurnNew = "2099/12/31"
                     Else
                         infTask.datTurnNew = datInit

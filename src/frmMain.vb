@@ -1042,8 +1042,8 @@ ExitProc:
                 bolwk = False
                 If Not bolInvalid Then
 
-                    ' Entries with intStatusId 1 are listed only when Invalid is ticked.
-                    If infwk.intStatusId = 1 Then
+                    ' Disabled tasks are listed only when Invalid is ticked.
+                    If infwk.intStatusId = basTaskScheduler.TASK_STATE.TASK_STATE_DISABLED Then
                         bolwk = False
                     Else
                         bolwk = True
@@ -1054,7 +1054,7 @@ ExitProc:
                 If Not bolwk Then Continue For
 
                 strBuf = pIn2String(infwk.strStatus, False, "", False)
-                If infwk.intStatusId = 1 Then
+                If infwk.intStatusId = basTaskScheduler.TASK_STATE.TASK_STATE_DISABLED Then
                     strBuf = strBuf & ControlChars.Tab & basTaskScheduler.pMSG_INVALID_YMD
                 Else
                     strBuf = strBuf & ControlChars.Tab & pIn2String(infwk.datTurnNew, False, mFORMAT_YMDHM, False)
@@ -1064,7 +1064,7 @@ ExitProc:
                 strBuf = strBuf & ControlChars.Tab & pIn2String(infwk.strTaskName, False, "", False)
                 lstTask.Items.Add(strBuf)
 
-                If infwk.intStatusId = 1 Then
+                If infwk.intStatusId = basTaskScheduler.TASK_STATE.TASK_STATE_DISABLED Then
                 Else
                     ' 続いてNexTimeｗ
                     If Not bolNextTime And Not bolNextTimeAll Then
