@@ -485,12 +485,12 @@ Public Class frmMain
             ' Selected rows, and rows with none of the markers, keep the default colours. The
             ' running status wins over dates, and newer dates win over older ones. Markers are
             ' matched anywhere in the row text.
-            If (strBuf.IndexOf("00.Running  :") = -1 And strBuf.IndexOf(mstrDayToday) = -1 _
+            If (strBuf.IndexOf(basTaskScheduler.pMSG_TASK_RUNNING) = -1 And strBuf.IndexOf(mstrDayToday) = -1 _
                 And strBuf.IndexOf(mstrDayPrev1) = -1 And strBuf.IndexOf(mstrDayPrev2) = -1 _
                 ) Or _
                 ((e.State And DrawItemState.Selected) <> 0) Then
 
-            ElseIf strBuf.IndexOf("00.Running  :") > -1 Then
+            ElseIf strBuf.IndexOf(basTaskScheduler.pMSG_TASK_RUNNING) > -1 Then
                 fg = Brushes.Blue
                 e.Graphics.FillRectangle(Brushes.Yellow, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             ElseIf strBuf.IndexOf(mstrDayToday) > -1 Then
@@ -526,15 +526,15 @@ Public Class frmMain
 
             e.DrawBackground()
 
-            If (strBuf.IndexOf("Task Started") = -1 And strBuf.IndexOf(mstrDayToday) = -1 _
+            If (strBuf.IndexOf(basTaskScheduler.pMSG_TASK_ACTION_STARTED) = -1 And strBuf.IndexOf(mstrDayToday) = -1 _
                 And strBuf.IndexOf(mstrDayPrev1) = -1 And strBuf.IndexOf(mstrDayPrev2) = -1 _
                 ) Or _
                 ((e.State And DrawItemState.Selected) <> 0) Then
 
-            ElseIf strBuf.IndexOf("Task Started") > -1 Then
+            ElseIf strBuf.IndexOf(basTaskScheduler.pMSG_TASK_ACTION_STARTED) > -1 Then
                 fg = minfColSet.brushTaskActionSt_Fore
                 e.Graphics.FillRectangle(minfColSet.brushTaskActionSt_Back, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
-            ElseIf strBuf.IndexOf("Instance already Running") > -1 Then
+            ElseIf strBuf.IndexOf(basTaskScheduler.pMSG_TASK_ACTION_RUNNING) > -1 Then
                 fg = minfColSet.brushTaskRunning_Fore
                 e.Graphics.FillRectangle(minfColSet.brushTaskRunning_Back, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             ElseIf strBuf.IndexOf(mstrDayToday) > -1 Then
@@ -550,7 +550,7 @@ Public Class frmMain
 
             ' This is checked after the chain above, so "Task Completed" rows get this colour even
             ' when selected.
-            If strBuf.IndexOf("Task Completed") > -1 Then
+            If strBuf.IndexOf(basTaskScheduler.pMSG_TASK_ACTION_COMPLETED) > -1 Then
                 fg = minfColSet.brushTaskCompleted_Fore
                 e.Graphics.FillRectangle(minfColSet.brushTaskCompleted_Back, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             End If
