@@ -216,12 +216,10 @@ Module basTaskScheduler
         Dim StrMsg As String = ""
         Dim taskService = New TaskScheduler.TaskScheduler()
         Dim rootFolderPath = "\"
-        Dim strPut As String = ""
-        Dim strPut2 As String = ""
+        Dim bolPut As Boolean = False
         Dim bolStateExecute As Boolean = False
         Dim infTask As pinfTaskScheduler = Nothing
         Dim datInit As DateTime
-        Dim datTurnNew As DateTime
 
         datInit = "2000/01/01"
         pGetTaskInfo = eRetCode.failed
@@ -240,7 +238,7 @@ Module basTaskScheduler
             ' Flags 0 leave hidden tasks out. Only the root folder is read, not its subfolders.
             For Each task As TaskScheduler.IRegisteredTask In taskFolder.GetTasks(0)
                 Dim state = task.State
-                strPut = False
+                bolPut = False
                 bolStateExecute = False
                 infTask.strTaskName = task.Name
                 ' Any task whose name contains "OneDrive", in any case, is never listed.
@@ -262,13 +260,13 @@ Module basTaskScheduler
                 ' When bolStateRunnning is True, only running tasks are kept. Otherwise every
                 ' task that is not skipped is kept.
                 If bolStateRunnning = False Then
-                    strPut = True
+                    bolPut = True
                 Else
                     If bolStateExecute = False Then Continue For
-                    strPut = True
+                    bolPut = True
                 End If
 
-                If strPut = False Then Continue For
+                If bolPut = False Then Continue For
 
 
                 ' A new list for every task is needed because infTask is one structure reused
@@ -317,9 +315,6 @@ Module basTaskScheduler
         Dim StrMsg As String = ""
         Dim taskService = New TaskScheduler.TaskScheduler()
         Dim rootFolderPath = "\"
-        Dim strPut As String = ""
-        Dim strPut2 As String = ""
-        Dim bolStateExecute As Boolean = False
         Dim infActionWk As pinfTaskAction = Nothing
         Dim infTriggerWk As pinfTaskTrigger = Nothing
         pGetTaskName2Detail = eRetCode.failed
@@ -485,9 +480,7 @@ Module basTaskScheduler
 
         'タスク履歴表示①
         Dim StrMsg As String = ""
-        Dim intFwk As String = strTaskName.IndexOf(":")
-        Dim strFwk As String = ""
-        Dim intActionId As Integer = 0
+        Dim intFwk As Integer = strTaskName.IndexOf(":")
         Dim infHisWk As pinfTaskSchedulerHis
         Dim datInit As DateTime
         Dim datNow As DateTime
@@ -515,7 +508,6 @@ Module basTaskScheduler
                                      and *[EventData[Data[@Name='TaskName']=""\{strTaskName}""]]")
 
 
-            strFwk = ""
             Using reader = New EventLogReader(query)
                 Dim logRecord As EventRecord = Nothing
                 Do
@@ -647,19 +639,14 @@ Module basTaskScheduler
         Dim frs As StreamReader
         Dim strBuf As String
         Dim iPos As Integer = 0
-        Dim dblKey As Double = 0
         Dim strent As String
         Dim strValue As String = ""
-        Dim dblValue As Double = 0
-        Dim bolValue As Boolean = False
         ' The file name is built from the executable name, so each executable keeps its own colour
         ' file in the settings folder, written in Shift-JIS.
         strPathFileColor = pAdd_PathFile(strAppSetteing, pGetApp2RouteExecuteName() & "_ColorSetting.ini")
         pGetSaveColorSetting = eRetCode.failed
 
         If bolGet = eGetSave.eGet Then
-            rInfColor = New pinfColorSetting
-
             ' Defaults are filled first, so any key missing from the file, or a read that fails
             ' partway, leaves the default colour for the fields not yet read.
             rInfColor = pSetColorDefault()
@@ -681,12 +668,6 @@ Module basTaskScheduler
                                 ' are ignored.
                                 strent = Mid(strBuf, 1, iPos)
                                 strValue = Mid(strBuf, iPos + 1)
-                                If UCase(strValue) = "TRUE" Then
-                                    bolValue = True
-                                Else
-                                    bolValue = False
-                                End If
-                                dblValue = pIn2Number(strValue)
                                 Select Case strent
                                     Case "TASK_ACTION_ST_FORE:"
                                         ' Values are read as OLE colour numbers through
