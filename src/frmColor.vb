@@ -103,23 +103,19 @@ Public Class frmColor
             Me.Close()
         Else
             Dim message As String
-            Dim Answer As MsgBoxResult
+            Dim Answer As DialogResult
             Dim myTitle As String
 
             message = "I’ve changed the color." & vbNewLine &
                             "Is it okay to close the form?"
 
-            Answer = MsgBoxResult.Ok 'the initial value
-
             myTitle = "Confirm"
 
-            ' MessageBox.Show returns a DialogResult. DialogResult.No and MsgBoxResult.No share
-            ' the value 7, so the comparison below holds.
             Answer =
              MessageBox.Show(Me, message,
              myTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
 
-            If Answer = MsgBoxResult.No Then
+            If Answer = DialogResult.No Then
                 Exit Sub
             End If
 

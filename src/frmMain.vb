@@ -297,14 +297,14 @@ Public Class frmMain
         If Not chkStartUp.Checked Then Exit Sub
 
         Dim stwkMSG As String = ""
-        Dim bolwkCancel As MsgBoxResult = MsgBoxResult.No
+        Dim Answer As DialogResult
 
         stwkMSG = "Do you want to disable" & ControlChars.CrLf
         stwkMSG = stwkMSG & "Automatic startup?"
 
-        bolwkCancel = MessageBox.Show(Me, stwkMSG, "Verification", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        Answer = MessageBox.Show(Me, stwkMSG, "Verification", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-        If bolwkCancel = MsgBoxResult.No Then
+        If Answer = DialogResult.No Then
             chkStartUp.Checked = True
         Else
             chkStartUp.Checked = False
