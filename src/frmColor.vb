@@ -256,13 +256,13 @@ Public Class frmColor
         'メイン画面のビュー設定を読んで、表示する
 
         '設定の格納場所
-        Dim pinfColorSetting As New pinfColorSetting
+        Dim infColorSetting As New pinfColorSetting
 
         ' The same stored colours go to the editable labels and to the _Read labels. The _Read
         ' labels are the baseline for Read.
-        pGetSaveColorSetting(eGetSave.eGet, pinfColorSetting)
+        pGetSaveColorSetting(eGetSave.eGet, infColorSetting)
 
-        With pinfColorSetting
+        With infColorSetting
             'TaskActionSt
             lblTaskActionSt.ForeColor = .colTaskActionSt_Fore
             lblTaskActionSt.BackColor = .colTaskActionSt_Back
@@ -321,14 +321,14 @@ Public Class frmColor
     ''' <remarks></remarks>
     Private Sub SetColorSettingDefault()
         '設定の格納場所
-        Dim pinfColorSetting As New pinfColorSetting
+        Dim infColorSetting As New pinfColorSetting
 
 
         ' Only the editable labels are reset, and the _Read labels keep the loaded colours. Read
         ' can still undo Default.
-        pinfColorSetting = pSetColorDefault()
+        infColorSetting = pSetColorDefault()
 
-        With pinfColorSetting
+        With infColorSetting
             'TaskActionSt
             lblTaskActionSt.ForeColor = .colTaskActionSt_Fore
             lblTaskActionSt.BackColor = .colTaskActionSt_Back
@@ -394,12 +394,12 @@ Public Class frmColor
     ''' <remarks></remarks>
     Private Function UpdateColorSetting() As eRetCode
         '設定の格納場所
-        Dim pinfColorSetting As New pinfColorSetting
+        Dim infColorSetting As New pinfColorSetting
 
 
         ' The labels are the only record of the edits, so whatever the six row labels show is what
         ' gets saved.
-        With pinfColorSetting
+        With infColorSetting
             'TaskActionSt
             .colTaskActionSt_Fore = lblTaskActionSt.ForeColor
             .colTaskActionSt_Back = lblTaskActionSt.BackColor
@@ -427,7 +427,7 @@ Public Class frmColor
         End With
 
         ' The result goes back to cmdUpdateColor_Click, which checks it for eRetCode.failed.
-        Return pGetSaveColorSetting(eGetSave.eSave, pinfColorSetting)
+        Return pGetSaveColorSetting(eGetSave.eSave, infColorSetting)
 
     End Function
 End Class
