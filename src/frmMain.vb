@@ -595,7 +595,6 @@ Public Class frmMain
                 Dim infTaskHis2 As New List(Of basTaskScheduler.pinfTaskSchedulerHis)
 
                 Dim datNow As Date = Now
-                Dim bolHis As Boolean = True
 
                 Dim stwkBufs() As String = strGet.Split(ControlChars.Tab)
                 Dim strwkTaskName As String = stwkBufs(2).Trim
@@ -608,7 +607,7 @@ Public Class frmMain
                 txtTaskName.Text = " " & strwkTaskName
                 objToolTip.SetToolTip(Me.lstTask, strwkTaskName)
 
-                basTaskScheduler.pGetTaskName2History(strwkTaskName, infTaskHis, datNow, bolHis)
+                basTaskScheduler.pGetTaskName2History(strwkTaskName, infTaskHis, datNow, True)
 
                 If infTaskHis.Count = 0 Then
                 Else
