@@ -478,7 +478,7 @@ Module basTaskScheduler
     ''' <remarks></remarks>
     Public Function pGetTaskName2History(ByVal strTaskName As String, ByRef rInfHis As List(Of pinfTaskSchedulerHis), ByRef rdatTrunNew As DateTime, ByVal bolMessagePut As Boolean) As eRetCode
 
-        'タスク履歴表示①
+        'タスク履歴表示
         Dim StrMsg As String = ""
         Dim intFwk As Integer = strTaskName.IndexOf(":")
         Dim infHisWk As pinfTaskSchedulerHis

@@ -99,7 +99,7 @@ Public Class frmMain
 
         cmdColor.Visible = False
 
-        '' ★ Clear source Directory Box
+        '' ★ Clear the time boxes
         Call TextBoxClear()
 
         '' VERSION_UP
@@ -128,7 +128,7 @@ Public Class frmMain
         mstrDayPrev2 = DateAdd(DateInterval.Day, -2, Now).ToString(mFORMAT_YMD)
 
 
-        ' イベントクラスに LogOff と Shutdown をフックする( ② )
+        ' イベントクラスに LogOff と Shutdown をフックする
         AddHandler Microsoft.Win32.SystemEvents.SessionEnding, New Microsoft.Win32.SessionEndingEventHandler(AddressOf OSShutDown)
 
     End Sub
@@ -1065,7 +1065,7 @@ ExitProc:
 
                 If infwk.intStatusId = basTaskScheduler.TASK_STATE.TASK_STATE_DISABLED Then
                 Else
-                    ' 続いてNexTimeｗ
+                    ' 続いて Next Time
                     If Not bolNextTime And Not bolNextTimeAll Then
                     Else
                         ' The window ends one day and one minute after datTurnNew. With datTurnNew
