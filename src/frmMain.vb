@@ -1156,7 +1156,6 @@ ExitProc:
 
         Dim strBuf As String = ""
         Dim strextend As String = ""
-        Dim strPathFileName As String = ""
         Dim bolwk As Boolean = False
 
         Dim objfstream As System.IO.StreamWriter = Nothing
@@ -1355,19 +1354,15 @@ ExitProc:
     ''' </summary>
     Private Sub AnalysisBatFile(strFileBat As String, intActionNum As Integer, intActionCallNo As Integer, bolRecursiveCall As Boolean)
 
-        Dim infActions As New List(Of basTaskScheduler.pinfTaskAction)
         Dim objStreamBat As System.IO.StreamReader = Nothing
         Dim strFolder As String = basFile.pGetFilePathName2PathNameNet(strFileBat).Trim
         Dim strFileNm As String = strFileBat.Trim
         Dim strBuf As String = ""
         Dim bolReadStart As Boolean = False
         Dim infAction As New basTaskScheduler.pinfTaskAction
-        Dim infActions_Wk As New List(Of basTaskScheduler.pinfTaskAction)
         Dim bolcall_bat As Boolean = False
         Dim intPointCall As Integer = 0
         Dim intPoint As Integer = 0
-        Dim intCnt As Integer = 0
-        Dim intActionCallCnt As Integer = 0
 
         ' Running count of scanned files. It is never reset in this class, so numbers keep rising
         ' in visit order.
@@ -1419,7 +1414,6 @@ ExitProc:
                 If bolRecursiveCall Then
                     mintCallNoNum += 1
                 Else
-                    intActionCallCnt += 1
                     mintCallNoNum = 0
                 End If
 
@@ -1453,8 +1447,6 @@ ExitProc:
                 infAction.strFileNm = strBuf.Trim
                 infAction.strArguments = ""
                 infAction.strFolderwk = ""
-
-                infActions.Add(infAction)
 
                 ' Only .bat files are followed, and only when they exist. .exe, .ps1 and .vbs
                 ' references are recorded but not opened.
