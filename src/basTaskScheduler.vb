@@ -483,13 +483,13 @@ Module basTaskScheduler
         Dim intFwk As Integer = strTaskName.IndexOf(":")
         Dim infHisWk As pinfTaskSchedulerHis
         Dim datInit As DateTime
-        Dim datNow As DateTime
-        Dim datTime As DateTime
+        Dim datStartedNew As DateTime
+        Dim datEventNew As DateTime
         pGetTaskName2History = eRetCode.failed
 
         datInit = "2000/01/01"
-        datNow = datInit
-        datTime = datInit
+        datStartedNew = datInit
+        datEventNew = datInit
 
 
         rInfHis.Clear()
@@ -521,14 +521,14 @@ Module basTaskScheduler
 
                     ' Event 100 is "Task Started" in pGetTaskHisActionIdToName.
                     If infHisWk.intActionId = 100 Then
-                        If infHisWk.datTrun > datNow Then
-                            datNow = infHisWk.datTrun
+                        If infHisWk.datTrun > datStartedNew Then
+                            datStartedNew = infHisWk.datTrun
                         End If
                     ElseIf infHisWk.intActionId = 200 Then
 
                     End If
-                    If infHisWk.datTrun > datTime Then
-                        datTime = infHisWk.datTrun
+                    If infHisWk.datTrun > datEventNew Then
+                        datEventNew = infHisWk.datTrun
                     End If
 
                     rInfHis.Add(infHisWk)
@@ -540,10 +540,10 @@ Module basTaskScheduler
             ' The newest "Task Started" event (100) wins. Without one, the newest event of any ID
             ' is used instead. With no events at all, rdatTrunNew stays 2000/01/01 and failed is
             ' returned.
-            If datNow = datInit Then
-                rdatTrunNew = datTime
+            If datStartedNew = datInit Then
+                rdatTrunNew = datEventNew
             Else
-                rdatTrunNew = datNow
+                rdatTrunNew = datStartedNew
             End If
 
             pGetTaskName2History = eRetCode.ok
